@@ -1,0 +1,13 @@
+namespace VeltaRixLauncher.My
+{
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Never)]
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "8.0.0.0")]
+    internal class MyApplication : global::Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase
+    {
+        [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+        public MyApplication() : 
+                base(global::Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+        {
+        }
+    }
+}
