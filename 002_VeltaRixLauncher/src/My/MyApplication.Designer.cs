@@ -6,7 +6,7 @@ namespace VeltaRixLauncher.My
     {
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         public MyApplication() : 
-                base(global::Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+                base()
         {
         }
     }
