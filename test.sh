@@ -15,4 +15,7 @@ ssh-keygen -F localhost >/dev/null || ssh-keyscan -H localhost >> ~/.ssh/known_h
 
 export MONO_IOMAP=all MONO_REGISTRY_PATH=$(mktemp -d)
 cd out
-xvfb-run -a mono xunit.console.exe VeltaRixLauncher.Tests.dll -noshadow
+# One Mono process a test assembly: Mono 6.8 crashes when one runner loads both.
+for tests in VeltaRixLauncher.Tests.dll telvalinveltarix.Tests.dll; do
+  timeout 1200 xvfb-run -a mono xunit.console.exe "$tests" -noshadow
+done

@@ -1,0 +1,122 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Microsoft.Win32
+
+' The program's forms share one registry key, one program folder and one X display, so tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program as the application framework starts it, on a thread of its own, and
+''' reaches its open forms. Dispose closes Main, which ends the program.
+''' </summary>
+Public NotInheritable Class ProgramRunner
+    Implements IDisposable
+
+    Public Shared ReadOnly ProgramFolder As String = Path.GetDirectoryName(GetType(Main).Assembly.Location)
+    Private ReadOnly program As Thread
+
+    Public Shared Sub SetRegistry(ByVal userName As String, ByVal sshGenerated As String)
+        Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Veltarix")
+            key.SetValue("username", userName)
+            key.SetValue("sshgenerated", sshGenerated)
+        End Using
+    End Sub
+
+    Public Shared Function RegistryValue(ByVal name As String) As String
+        Using key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Veltarix")
+            Return CStr(key.GetValue(name))
+        End Using
+    End Function
+
+    Public Sub New()
+        program = New Thread(Sub() GetType(Main).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        program.SetApartmentState(ApartmentState.STA)
+        program.IsBackground = True
+        program.Start()
+    End Sub
+
+    Public Function Ended() As Boolean
+        Return program.Join(20000)
+    End Function
+
+    ''' <summary>Waits for an open form of type T.</summary>
+    Public Function Form(Of T As Form)() As T
+        Return CType(WaitFor(Function(f) TypeOf f Is T), T)
+    End Function
+
+    ''' <summary>Waits for Main and for its start-up (the balloon tip) to settle, as a user would.</summary>
+    Public Function MainWindow() As Main
+        Dim window As Main = Form(Of Main)()
+        Thread.Sleep(1000)
+        Return window
+    End Function
+
+    Public Shared Function OpenForms() As Form()
+        Try
+            Return Application.OpenForms.Cast(Of Form)().ToArray()
+        Catch ex As InvalidOperationException
+            Return New Form() {}
+        End Try
+    End Function
+
+    Private Function WaitFor(ByVal match As Func(Of Form, Boolean)) As Form
+        For i As Integer = 1 To 400
+            Dim found As Form = OpenForms().FirstOrDefault(Function(f) f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso match(f))
+            If found IsNot Nothing Then Return found
+            Thread.Sleep(50)
+        Next
+        Throw New TimeoutException("No such form opened")
+    End Function
+
+    ''' <summary>
+    ''' Runs code on the program's thread and waits for it. The test's execution context does
+    ''' not flow along, so the program's default form instances are the ones the code sees.
+    ''' </summary>
+    Public Shared Function Run(Of T)(ByVal form As Form, ByVal code As Func(Of T)) As T
+        Using ExecutionContext.SuppressFlow()
+            Return CType(form.Invoke(code), T)
+        End Using
+    End Function
+
+    Public Shared Sub Run(ByVal form As Form, ByVal code As Action)
+        Using ExecutionContext.SuppressFlow()
+            form.Invoke(code)
+        End Using
+    End Sub
+
+    ''' <summary>Waits up to ten seconds for a condition that the program's thread checks.</summary>
+    Public Shared Function Eventually(ByVal form As Form, ByVal condition As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 200
+            If Run(form, condition) Then Return True
+            Thread.Sleep(50)
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Runs code on the program's thread without waiting, for a click that opens a modal window.</summary>
+    Public Shared Sub Post(ByVal form As Form, ByVal code As Action)
+        Using ExecutionContext.SuppressFlow()
+            form.BeginInvoke(code)
+        End Using
+    End Sub
+
+    ''' <summary>Waits for a message box, answers it and returns "caption: text".</summary>
+    Public Function Answer(ByVal result As DialogResult) As String
+        Dim box As Form = WaitFor(Function(f) f.GetType().Name = "MessageBoxForm")
+        Dim text As String = box.Text & ": " & CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+        Run(box, Sub() box.DialogResult = result)
+        For i As Integer = 1 To 100
+            If Not OpenForms().Contains(box) Then Exit For
+            Thread.Sleep(50)
+        Next
+        Return text
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If program.IsAlive Then
+            Dim main As Form = OpenForms().FirstOrDefault(Function(f) TypeOf f Is Main AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed)
+            If main IsNot Nothing Then Run(main, Sub() main.Close())
+            program.Join(20000)
+        End If
+    End Sub
+End Class
