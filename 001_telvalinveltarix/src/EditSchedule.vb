@@ -177,16 +177,16 @@ Public Class EditSchedule
             JDetail.jobname = cbPreviousJobs.SelectedValue
             lists = Index.GetElementsByTagName("Folder")
             For Each node As XmlNode In lists
-                JobDetail.folders.Add(node.Attributes.Item("path").Value)
+                JobDetail.folders.Add(node.Attributes("path").Value)
             Next
             lists = Index.GetElementsByTagName("Schedule")
-            JDetail.frequency = lists.Item(0).Attributes.Item("frequency").Value
-            JDetail.day = lists.Item(0).Attributes.Item("day").Value
-            JDetail.time = lists.Item(0).Attributes.Item("time").Value
+            JDetail.frequency = lists.Item(0).Attributes("frequency").Value
+            JDetail.day = lists.Item(0).Attributes("day").Value
+            JDetail.time = lists.Item(0).Attributes("time").Value
             ' The attribute text is converted to Boolean. If any Schedule attribute is missing,
             ' Item returns Nothing and .Value throws, which is not caught here.
-            JDetail.firstrun = lists.Item(0).Attributes.Item("firstrun").Value
-            JDetail.lastruntime = lists.Item(0).Attributes.Item("lastruntime").Value
+            JDetail.firstrun = lists.Item(0).Attributes("firstrun").Value
+            JDetail.lastruntime = lists.Item(0).Attributes("lastruntime").Value
             Return True
         Else
             MessageBox.Show("Backup Job Details Not Found")
@@ -409,7 +409,7 @@ Public Class EditSchedule
         Select Case JDetail.frequency.ToLower
             Case "manual"
                 Dim ProcInfo As New ProcessStartInfo
-                ProcInfo.FileName = Application.StartupPath & "\VeltaRixLauncher.exe"
+                ProcInfo.FileName = IO.Path.Combine(Application.StartupPath, "VeltaRixLauncher.exe")
                 ProcInfo.Arguments = Main.CurrentUser & Space(1) & cbPreviousJobs.SelectedItem.Trim
                 Dim proc As New Process
                 proc.StartInfo = ProcInfo

@@ -489,7 +489,7 @@ Public Class NewSchedule
         Select Case sch.frequency.ToLower
             Case "manual"
                 Dim st As New ProcessStartInfo
-                st.FileName = Application.StartupPath & "\VeltaRixLauncher.exe"
+                st.FileName = IO.Path.Combine(Application.StartupPath, "VeltaRixLauncher.exe")
                 st.Arguments = Main.CurrentUser & Space(1) & txtJobName.Text.Trim()
                 Dim prc As New Process
                 prc.StartInfo = st

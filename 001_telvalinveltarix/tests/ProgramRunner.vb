@@ -14,6 +14,9 @@ Public NotInheritable Class ProgramRunner
 
     Public Shared ReadOnly ProgramFolder As String = Path.GetDirectoryName(GetType(Main).Assembly.Location)
     Private ReadOnly program As Thread
+    Private mainForm As Main
+    ' Windows that an earlier program run left behind are not this run's.
+    Private ReadOnly leftOver As Form() = OpenForms()
 
     Public Shared Sub SetRegistry(ByVal userName As String, ByVal sshGenerated As String)
         Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Veltarix")
@@ -46,22 +49,26 @@ Public NotInheritable Class ProgramRunner
 
     ''' <summary>Waits for Main and for its start-up (the balloon tip) to settle, as a user would.</summary>
     Public Function MainWindow() As Main
-        Dim window As Main = Form(Of Main)()
-        Thread.Sleep(1000)
-        Return window
+        If mainForm Is Nothing Then
+            mainForm = Form(Of Main)()
+            Thread.Sleep(1000)
+        End If
+        Return mainForm
     End Function
 
+    ''' <summary>The open windows; the list may change while it is read, then it is read again.</summary>
     Public Shared Function OpenForms() As Form()
-        Try
-            Return Application.OpenForms.Cast(Of Form)().ToArray()
-        Catch ex As InvalidOperationException
-            Return New Form() {}
-        End Try
+        Do
+            Try
+                Return Application.OpenForms.Cast(Of Form)().ToArray()
+            Catch ex As InvalidOperationException
+            End Try
+        Loop
     End Function
 
     Private Function WaitFor(ByVal match As Func(Of Form, Boolean)) As Form
         For i As Integer = 1 To 400
-            Dim found As Form = OpenForms().FirstOrDefault(Function(f) f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso match(f))
+            Dim found As Form = OpenForms().FirstOrDefault(Function(f) f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso Not leftOver.Contains(f) AndAlso match(f))
             If found IsNot Nothing Then Return found
             Thread.Sleep(50)
         Next
@@ -114,9 +121,15 @@ Public NotInheritable Class ProgramRunner
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If program.IsAlive Then
-            Dim main As Form = OpenForms().FirstOrDefault(Function(f) TypeOf f Is Main AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed)
-            If main IsNot Nothing Then Run(main, Sub() main.Close())
-            program.Join(20000)
+            If mainForm Is Nothing Then mainForm = CType(OpenForms().FirstOrDefault(Function(f) TypeOf f Is Main AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso Not leftOver.Contains(f)), Main)
+            If mainForm IsNot Nothing Then Run(mainForm, Sub() mainForm.Close())
+            ' Under Mono the message loop can go on after Main has closed (seen after a modal
+            ' dialog was cancelled), and a second program thread in the same process then
+            ' stalls; such a thread is ended here.
+            If Not program.Join(5000) Then
+                program.Abort()
+                program.Join(5000)
+            End If
         End If
     End Sub
 End Class
