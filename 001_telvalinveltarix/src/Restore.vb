@@ -221,7 +221,7 @@ Public Class Restore
     End Property
     Private Sub btnConnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTPConnect.Click
         If ErrorCheck() Then
-            InitiateConnection("backup.example", Main.UserName, txtpassword.Text.Trim)
+            InitiateConnection(My.Settings.BackupServer, Main.UserName, txtpassword.Text.Trim)
             Dim list As Threading.Thread = New Threading.Thread(AddressOf GetList)
             list.Start()
         End If
