@@ -14,10 +14,6 @@ Public Class FTPclient
         "^(?<type>[-dlbcps])\S*\s+\d+\s+\S+\s+(?:\S+\s+)?\d+\s+" &
         "(?<date>[A-Za-z]{3}\s+\d{1,2}\s+(?:\d{1,2}:\d{2}|\d{4}))\s(?<name>.+)$")
 
-    ' MS-DOS style: "12-15-26  10:00AM  <DIR>  docs" or "12-15-26  10:00AM  12  a.txt".
-    Private Shared ReadOnly DosLine As New Regex(
-        "^\d{1,2}-\d{1,2}-\d{2,4}\s+\d{1,2}:\d{2}\s*(?:[AaPp][Mm])?\s+(?<size><DIR>|\d+)\s+(?<name>.+)$")
-
     Private ReadOnly _hostname As String
     Private ReadOnly _username As String
     Private ReadOnly _password As String
@@ -126,34 +122,14 @@ Public Class FTPclient
     End Function
 
     Private Shared Function ParseLine(ByVal folder As String, ByVal line As String) As FTPfileInfo
-        Dim name As String
-        Dim type As FTPfileInfo.DirectoryEntryTypes
-
         Dim m As Match = UnixLine.Match(line)
-        If m.Success Then
-            name = m.Groups("name").Value
-            If m.Groups("type").Value = "d" Then
-                type = FTPfileInfo.DirectoryEntryTypes.Directory
-            Else
-                type = FTPfileInfo.DirectoryEntryTypes.File
-                ' A symbolic link is listed as "name -> target".
-                If m.Groups("type").Value = "l" AndAlso name.Contains(" -> ") Then
-                    name = name.Substring(0, name.IndexOf(" -> "))
-                End If
-            End If
-        Else
-            m = DosLine.Match(line)
-            If Not m.Success Then Return Nothing
-            name = m.Groups("name").Value
-            If m.Groups("size").Value = "<DIR>" Then
-                type = FTPfileInfo.DirectoryEntryTypes.Directory
-            Else
-                type = FTPfileInfo.DirectoryEntryTypes.File
-            End If
+        If Not m.Success Then Return Nothing
+        Dim name As String = m.Groups("name").Value
+        If name = "." OrElse name = ".." Then Return Nothing
+        If m.Groups("type").Value = "d" Then
+            Return New FTPfileInfo(folder, name, FTPfileInfo.DirectoryEntryTypes.Directory)
         End If
-
-        If name = "." OrElse name = ".." OrElse name.Length = 0 Then Return Nothing
-        Return New FTPfileInfo(folder, name, type)
+        Return New FTPfileInfo(folder, name, FTPfileInfo.DirectoryEntryTypes.File)
     End Function
 
 End Class
