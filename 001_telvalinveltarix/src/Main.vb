@@ -139,8 +139,8 @@ Public Class Main
         Next
         RaiseEvent Status("Application State: Ready")
         Me.WindowState = FormWindowState.Minimized
-        Me.Visible = False
         Me.ShowInTaskbar = False
+        Me.Visible = False
         ' Windows applies its own display time to balloon tips, so the 5 ms timeout does not make
         ' the tip vanish at once.
         VeltaRixDataSolutions.ShowBalloonTip(5, "Veltarix Backup", "Double Click To Restore Veltarix Backup Utility", ToolTipIcon.Info)
