@@ -132,14 +132,14 @@ Public Class EditSchedule
             If JDetail.frequency.ToLower = "everyday" Or JDetail.frequency.ToLower = "daily" Then
                 Try
                     chkDaily.Checked = True
-                    dtpDaily.Text = JDetail.time
+                    dtpDaily.Value = DateTime.Parse(JDetail.time)
                 Catch ex As Exception
                 End Try
             ElseIf JDetail.frequency.ToLower = "weekly" Then
                 Try
                     chkWeekly.Checked = True
                     cbWeekDays.SelectedItem = JDetail.day
-                    dtpWeekly.Text = JDetail.time
+                    dtpWeekly.Value = DateTime.Parse(JDetail.time)
                 Catch ex As Exception
                 End Try
             ElseIf JDetail.frequency.ToLower = "monthly" Then

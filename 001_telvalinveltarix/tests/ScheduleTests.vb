@@ -206,6 +206,7 @@ Public Class ScheduleTests
         Using app As New ProgramRunner()
             Dim form As EditSchedule = OpenEditSchedule(app)
             Assert.True(ProgramRunner.Run(form, Function() form.chkDaily.Checked AndAlso form.SelectedFolders.Items.Count = 1 AndAlso form.cbPreviousJobs.Items.Contains(Job)))
+            Assert.Equal("09:30", ProgramRunner.Run(form, Function() form.dtpDaily.Value.ToString("HH:mm")))
 
             SelectFolder(form, form.ExpTree1, Path.Combine(Source, "Photos"))
             ProgramRunner.Run(form, Sub()
