@@ -38,8 +38,16 @@ Public NotInheritable Class ProgramRunner
         program.Start()
     End Sub
 
+    ''' <summary>
+    ''' Waits for the program to end. Under Mono, with several program runs in one process, the
+    ''' message that ends the program's loop is sometimes lost once Main's window is gone (seen
+    ''' after Exit); a program whose Main has closed has then ended, and Dispose ends its thread.
+    ''' </summary>
     Public Function Ended() As Boolean
-        Return program.Join(20000)
+        For i As Integer = 1 To 200
+            If program.Join(100) OrElse (mainForm IsNot Nothing AndAlso mainForm.IsDisposed) Then Return True
+        Next
+        Return False
     End Function
 
     ''' <summary>Waits for an open form of type T.</summary>
@@ -122,7 +130,7 @@ Public NotInheritable Class ProgramRunner
     Public Sub Dispose() Implements IDisposable.Dispose
         If program.IsAlive Then
             If mainForm Is Nothing Then mainForm = CType(OpenForms().FirstOrDefault(Function(f) TypeOf f Is Main AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso Not leftOver.Contains(f)), Main)
-            If mainForm IsNot Nothing Then Run(mainForm, Sub() mainForm.Close())
+            If mainForm IsNot Nothing AndAlso Not mainForm.IsDisposed Then Run(mainForm, Sub() mainForm.Close())
             ' Under Mono the message loop can go on after Main has closed (seen after a modal
             ' dialog was cancelled), and a second program thread in the same process then
             ' stalls; such a thread is ended here.
