@@ -239,11 +239,12 @@ Public Class ScheduleTests
             Assert.Contains("Remove Backup File Too ?", app.Answer(answer))
             app.Answer(DialogResult.OK)
 
-            ' The job list is read on the program's thread first, so the click has run to its end
-            ' (the index file goes after the last message box) before the files are checked.
-            Assert.Equal(indexLeft, ProgramRunner.Run(form, Function() form.cbPreviousJobs.Items.Contains(Job)))
+            ' The click goes on after its last message box closes: the index file goes, then the job
+            ' list is read again, which is awaited before the files are checked.
+            ProgramRunner.Eventually(form, Function() form.cbPreviousJobs.Items.Contains(Job) = indexLeft)
             Assert.Equal(taskLeft, File.Exists(TaskFile(Job)))
             Assert.Equal(indexLeft, File.Exists(IndexFile(Job)))
+            Assert.Equal(indexLeft, ProgramRunner.Run(form, Function() form.cbPreviousJobs.Items.Contains(Job)))
         End Using
     End Sub
 End Class
