@@ -17,13 +17,13 @@ Public Class Main
     Private Sub LoadSettings()
         Try
             Dim key As RegistryKey
-            ' Opening with write access throws without write rights to this key under
-            ' LocalMachine, and that also lands in the Catch.
-            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Veltarix", True)
+            ' Opened read-only, so a user without write rights to this key under LocalMachine
+            ' can start the program.
+            key = Registry.LocalMachine.OpenSubKey("SOFTWARE\Veltarix")
             If Not key Is Nothing Then
                 RegSetting.UName = key.GetValue("username")
-                'load sshgenerated from registry
-                RegSetting.SSHGenerated = Boolean.Parse(key.GetValue("sshgenerated"))
+                'load sshgenerated from registry; a missing value means no keys yet
+                RegSetting.SSHGenerated = Boolean.Parse(key.GetValue("sshgenerated", "False"))
                 key.Close()
                 ' The ssh timer fires after 500 ms, so the key generator opens once the main
                 ' window is up, and only while keys are not yet recorded as generated.
@@ -268,7 +268,7 @@ Public Class Main
         newTask.RegistrationInfo.Description = "Automated Backup"
 
         'This is for the date attributes
-        Dim timeTrigger As ITimeTrigger
+        Dim timeTrigger As IDailyTrigger
         ' The daily trigger repeats every day between the start and end boundaries, which are
         ' local times with no zone.
         timeTrigger = newTask.Triggers.Create(_TASK_TRIGGER_TYPE2.TASK_TRIGGER_DAILY)

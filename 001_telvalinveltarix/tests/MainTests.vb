@@ -15,6 +15,18 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub StartWithoutTheSshGeneratedValueOpensTheSshKeyWindow()
+        ProgramRunner.SetRegistry("alice@localhost", "False")
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Veltarix", True)
+            key.DeleteValue("sshgenerated")
+        End Using
+        Using app As New ProgramRunner()
+            app.Form(Of sshkeygen)()
+            Assert.Equal("alice@localhost", ProgramRunner.Run(app.MainWindow(), Function() app.MainWindow().UserName))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartWithoutTheKeySaysInvalidInstallAndCloses()
         Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Veltarix", False)
         Using app As New ProgramRunner()
