@@ -82,6 +82,8 @@ Public Class EditSchedule
 	End Sub
     Private Sub EditSchedule_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Location = New Point(0, 0)
+        ' A weekday is preselected, so a job switched to weekly has one; a weekly job's own day replaces it.
+        cbWeekDays.SelectedIndex = 0
         ' Saved jobs are listed only once SSH keys exist. Otherwise the job list stays empty.
         If Main.SshGenerated Then
             SeekPreviousJobs()
@@ -95,7 +97,8 @@ Public Class EditSchedule
         cbPreviousJobs.Items.Clear()
 		Dim tInfo As IO.FileInfo
 
-		' Throws if the Backups folder does not exist. CreateIndex is what creates that folder.
+		' No Backups folder yet means no jobs; CreateIndex is what creates that folder.
+		If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Backups") Then Exit Sub
 		For Each foundfile As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\Backups")
 			tInfo = My.Computer.FileSystem.GetFileInfo(foundfile)
 			If tInfo.Extension = ".required" Then
@@ -145,11 +148,11 @@ Public Class EditSchedule
             ElseIf JDetail.frequency.ToLower = "monthly" Then
                 Try
                     chkMonthly.Checked = True
-                    ' The saved day is joined to the current month and year and parsed with the
-                    ' current culture. A day the current month lacks makes this throw, and the
-                    ' empty Catch leaves the earlier picker values in place.
-                    MonthCalendar1.TodayDate = DateTime.Parse(JDetail.day & "/" & DateTime.Today.Month & "/" & DateTime.Today.Year)
-                    dtpMonthly.Value = JDetail.day & "/" & DateTime.Today.Month & "/" & DateTime.Today.Year & Space(1) & JDetail.time
+                    ' The saved day is set in the current month and year. A day the current month
+                    ' lacks makes this throw, and the empty Catch leaves the earlier picker values
+                    ' in place.
+                    MonthCalendar1.TodayDate = New DateTime(DateTime.Today.Year, DateTime.Today.Month, Integer.Parse(JDetail.day))
+                    dtpMonthly.Value = MonthCalendar1.TodayDate.Add(DateTime.Parse(JDetail.time).TimeOfDay)
                 Catch ex As Exception
                 End Try
             ElseIf JDetail.frequency.ToLower = "manual" Then
@@ -201,6 +204,10 @@ Public Class EditSchedule
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If cbPreviousJobs.SelectedItem Is Nothing Then
+            MessageBox.Show("Please select a backup job", "VeltaRix", MessageBoxButtons.OK)
+            Exit Sub
+        End If
         If chkManual.Checked = False Then
             If LoginInfo.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
                 MessageBox.Show("Windows Credentials required to schedule a new job", "Scheduling was cancelled", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -217,10 +224,11 @@ Public Class EditSchedule
         End If
 
         ' Order matters. SetSchedule fills JDetail, which CreateIndex writes and ScheduleJob2
-        ' reads. JobExists2 removes the old task and index file before they are rewritten.
+        ' reads. JobExists2 removes the old task and index file before they are rewritten. An
+        ' index that could not be written is shown, and then no task is scheduled.
         SetSchedule()
         JobExists2(cbPreviousJobs.SelectedItem)
-        CreateIndex(cbPreviousJobs.SelectedItem)
+        If Not CreateIndex(cbPreviousJobs.SelectedItem) Then Exit Sub
         ScheduleJob2()
         Me.Close()
     End Sub
@@ -277,7 +285,7 @@ Public Class EditSchedule
                 Dim trigger As IDailyTrigger
                 trigger = task.Triggers.Create(_TASK_TRIGGER_TYPE2.TASK_TRIGGER_DAILY)
                 trigger.DaysInterval = 1 ' Every one day.
-                trigger.StartBoundary = GetTimeStringShort() & JDetail.time
+                trigger.StartBoundary = GetTimeStringShort() & dtpDaily.Value.ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                 trigger.EndBoundary = GetTimeStringEnd()
                 ' Overrides the False set earlier, so the daily task does not start on battery.
                 task.Settings.DisallowStartIfOnBatteries = True
@@ -553,8 +561,8 @@ Public Class EditSchedule
         If chkDaily.Checked = True Then
             JDetail.frequency = "daily"
             JDetail.day = "everyday"
-            ' ToShortTimeString follows the current culture. The same text is later assigned back
-            ' to the picker's Text when the job is reloaded.
+            ' ToShortTimeString follows the current culture. The same text is parsed back into
+            ' the picker when the job is reloaded.
             JDetail.time = dtpDaily.Value.ToShortTimeString
         ElseIf chkWeekly.Checked = True Then
             JDetail.frequency = "weekly"
@@ -597,8 +605,8 @@ Public Class EditSchedule
 
     End Function
     ''' <summary>
-    ''' A name not listed returns the enum's default value. If no weekday is selected, day is
-    ''' Nothing and ToLower throws.
+    ''' A name not listed returns the enum's default value. Load preselects a weekday, so day is
+    ''' never Nothing here.
     ''' </summary>
     Private Function getDay(ByVal day As String) As DaysOfTheWeek
         Select Case day.ToLower
@@ -621,7 +629,7 @@ Public Class EditSchedule
 
     End Function
 
-    Private Sub CreateIndex(ByVal backupjob As String)
+    Private Function CreateIndex(ByVal backupjob As String) As Boolean
         If My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Backups") = False Then
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\Backups")
         ElseIf My.Computer.FileSystem.FileExists(backupjob & ".required") Then
@@ -677,12 +685,15 @@ Public Class EditSchedule
             Writer.WriteEndDocument()
             Writer.Flush()
         Catch ex As Exception
+            MessageBox.Show("Error, Backup Job Not Saved" & Chr(13) & ex.Message, "Backup Scheduling Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         Finally
             If Writer IsNot Nothing Then
                 Writer.Close()
             End If
         End Try
-    End Sub
+        Return True
+    End Function
     Private Sub MonthCalendar1_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
         ' Copies the selection into TodayDate, which SetSchedule and ScheduleJob2 read as the
         ' chosen monthly day.

@@ -79,9 +79,9 @@ Public Class NewSchedule
 
     ''' <summary>
     ''' Writes Backups\&lt;job&gt;.required under the program folder. SeekPreviousJobs looks for
-    ''' this extension to spot jobs that already exist.
+    ''' this extension to spot jobs that already exist. Returns False when the file could not be written.
     ''' </summary>
-    Private Sub CreateIndex(ByVal backupjob As String)
+    Private Function CreateIndex(ByVal backupjob As String) As Boolean
         Dim xmlWriter As XmlTextWriter = Nothing
         If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Backups") Then
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\Backups")
@@ -89,8 +89,8 @@ Public Class NewSchedule
 
         Try
 
-            ' Any failure while writing is caught here. The Finally block still closes the writer,
-            ' so a half-written file can stay on disk.
+            ' Any failure while writing is shown here and returns False. The Finally block still
+            ' closes the writer, so a half-written file can stay on disk.
             xmlWriter = New XmlTextWriter(Application.StartupPath & "\Backups\" & backupjob & ".required", System.Text.Encoding.UTF8)
 
             xmlWriter.Formatting = Formatting.Indented
@@ -135,13 +135,15 @@ Public Class NewSchedule
             xmlWriter.Flush()
 
         Catch exc As Exception
-
+            MessageBox.Show("Error, Backup Job Not Saved" & Chr(13) & exc.Message, "Backup Scheduling Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         Finally
             If Not xmlWriter Is Nothing Then
                 xmlWriter.Close()
             End If
         End Try
-    End Sub
+        Return True
+    End Function
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If String.IsNullOrEmpty(txtJobName.Text.Trim()) Then
@@ -175,11 +177,12 @@ Public Class NewSchedule
             End If
 
             ' The order matters. SetSchedule fills sch, CreateIndex writes sch to the index, and
-            ' ScheduleJob2 branches on sch.frequency.
+            ' ScheduleJob2 branches on sch.frequency. A job whose index was not written is not
+            ' scheduled, and the form stays open.
             SetSchedule()
 
             If Not String.IsNullOrEmpty(txtJobName.Text) Then
-                CreateIndex(txtJobName.Text)
+                If Not CreateIndex(txtJobName.Text.Trim()) Then Return
                 ScheduleJob2()
             End If
 
@@ -194,10 +197,12 @@ Public Class NewSchedule
     ''' </summary>
     Private Sub SeekPreviousJobs()
         PreviousJobs.Clear()
+        ' No Backups folder yet means no jobs; CreateIndex makes it with the first one.
+        If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Backups") Then Return
         For Each fil As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\Backups")
             Dim fi As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(fil)
             If fi.Extension = ".required" Then
-                PreviousJobs.Add(fi.Name)
+                PreviousJobs.Add(fi.Name.ToLower())
             End If
         Next
 
@@ -207,9 +212,8 @@ Public Class NewSchedule
         Dim result As Boolean = True
 
 
-        ' ArrayList.Contains uses exact string equality, so the name must match the file name,
-        ' case included.
-        If PreviousJobs.Contains(str & ".required") Then
+        ' Names are compared in lower case, as the file system and the task names ignore case.
+        If PreviousJobs.Contains((str & ".required").ToLower()) Then
             MessageBox.Show("Error, Backup Job Already Exist" & Chr(13) & "Unique Backup Name Required", "Backup Scheduling Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             result = False
         End If
@@ -256,18 +260,18 @@ Public Class NewSchedule
     End Sub
 
     ''' <summary>
-    ''' Previous jobs are loaded and a weekday is preselected only once SSH keys exist. Otherwise
-    ''' PreviousJobs stays empty and cbWeekDays has no selection.
+    ''' Previous jobs are loaded only once SSH keys exist. Otherwise PreviousJobs stays empty. A
+    ''' weekday is always preselected, so a weekly job has one.
     ''' </summary>
     Private Sub NewSchedule_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Location = New Point(0, 0)
         If (Main.SshGenerated = True) Then
             SeekPreviousJobs()
-            cbWeekDays.SelectedIndex = 0
         Else
             MessageBox.Show("Please Generate SSH Keys First", "RPD Backup, Error Scheduling Job", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End If
+        cbWeekDays.SelectedIndex = 0
     End Sub
 
     Private Sub MonthCalendar1_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
@@ -358,8 +362,8 @@ Public Class NewSchedule
                 Dim DailyTrigger As IDailyTrigger = CType(TaskDef1.Triggers.Create(_TASK_TRIGGER_TYPE2.TASK_TRIGGER_DAILY), IDailyTrigger)
                 DailyTrigger.DaysInterval = 1
                 ' The start boundary is today's date from GetTimeStringShort followed by the
-                ' chosen short time string.
-                DailyTrigger.StartBoundary = GetTimeStringShort() & sch.time
+                ' chosen time as HH:mm:ss.
+                DailyTrigger.StartBoundary = GetTimeStringShort() & dtpDaily.Value.ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                 DailyTrigger.EndBoundary = GetTimeStringEnd()
 
                 'Optional Task Settings 
@@ -521,19 +525,19 @@ Public Class NewSchedule
 
     Private Function GetDayInt(ByVal day As String) As Short
         Select Case day.ToLower
-            Case "Monday"
+            Case "monday"
                 Return 2
-            Case "Tuesday"
+            Case "tuesday"
                 Return 3
-            Case "Wednesday"
+            Case "wednesday"
                 Return 4
-            Case "Thursday"
+            Case "thursday"
                 Return 5
-            Case "Friday"
+            Case "friday"
                 Return 6
-            Case "Saturday"
+            Case "saturday"
                 Return 7
-            Case "Sunday"
+            Case "sunday"
                 Return 1
             Case Else
                 Return 0

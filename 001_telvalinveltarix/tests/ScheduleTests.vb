@@ -69,6 +69,11 @@ Public Class ScheduleTests
     Private Function OpenNewSchedule(ByVal app As ProgramRunner) As NewSchedule
         Dim main As Main = app.MainWindow()
         ProgramRunner.Run(main, Sub() main.NewBackupToolStripMenuItem.PerformClick())
+        Return FillNewSchedule(app)
+    End Function
+
+    ''' <summary>Adds the two folders and the job name in the open New Backup window.</summary>
+    Private Function FillNewSchedule(ByVal app As ProgramRunner) As NewSchedule
         Dim form As NewSchedule = app.Form(Of NewSchedule)()
         SelectFolder(form, form.ExpTree1, Path.Combine(Source, "Documents"))
         ProgramRunner.Run(form, Sub() form.Button3.PerformClick())
@@ -169,6 +174,14 @@ Public Class ScheduleTests
                 Assert.Contains("Windows Credentials required", app.Answer(DialogResult.OK))
                 Assert.False(File.Exists(IndexFile(Job)))
                 Assert.False(File.Exists(TaskFile(Job)))
+
+                ' A name that no index file can take: the error shows, no task is saved, the window stays.
+                ProgramRunner.Run(form, Sub() form.txtJobName.Text = Job & "/Docs")
+                ProgramRunner.Post(form, Sub() form.Button2.PerformClick())
+                Login(app, "backupuser")
+                Assert.Contains("Backup Job Not Saved", app.Answer(DialogResult.OK))
+                Assert.False(Directory.Exists(Path.GetDirectoryName(TaskFile(Job & "/Docs"))))
+                Assert.False(ProgramRunner.Run(form, Function() form.IsDisposed))
             End Using
 
             ProgramRunner.SetRegistry("veltarix@localhost", "False")
@@ -181,6 +194,57 @@ Public Class ScheduleTests
             End Using
         Finally
             File.Delete(IndexFile("Taken"))
+            If Directory.Exists(Path.GetDirectoryName(TaskFile(Job & "/Docs"))) Then Directory.Delete(Path.GetDirectoryName(TaskFile(Job & "/Docs")), True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithoutSshKeysAWeeklyJobTakesThePreselectedDay()
+        ProgramRunner.SetRegistry("veltarix@localhost", "False")
+        Using app As New ProgramRunner()
+            Dim main As Main = app.MainWindow()
+            ProgramRunner.Post(main, Sub() main.NewBackupToolStripMenuItem.PerformClick())
+            Assert.Contains("Please Generate SSH Keys First", app.Answer(DialogResult.OK))
+            ' Load goes on once the box has closed, and ends with a weekday chosen.
+            Dim shown As NewSchedule = app.Form(Of NewSchedule)()
+            Assert.True(ProgramRunner.Eventually(shown, Function() shown.cbWeekDays.SelectedIndex = 0))
+            Dim form As NewSchedule = FillNewSchedule(app)
+            ProgramRunner.Run(form, Sub()
+                                        form.chkWeekly.Checked = True
+                                        form.dtpWeekly.Value = New DateTime(2026, 12, 15, 9, 30, 0)
+                                    End Sub)
+            ProgramRunner.Post(form, Sub() form.Button2.PerformClick())
+            Login(app, "backupuser")
+            Assert.True(ProgramRunner.Eventually(main, Function() form.IsDisposed))
+            Assert.Contains("Trigger=Weekly at 09:30 on Monday every 1 week(s)", File.ReadAllLines(TaskFile(Job)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutTheBackupsFolderEditListsNothingAndNewCreatesIt()
+        Dim backups As String = Path.Combine(ProgramRunner.ProgramFolder, "Backups")
+        Directory.Move(backups, backups & ".aside")
+        Try
+            Using app As New ProgramRunner()
+                Dim main As Main = app.MainWindow()
+                ProgramRunner.Run(main, Sub() main.EditBackupToolStripMenuItem.PerformClick())
+                Dim edit As EditSchedule = app.Form(Of EditSchedule)()
+                Assert.Equal(0, ProgramRunner.Run(edit, Function() edit.cbPreviousJobs.Items.Count))
+                ' Submit with no job picked asks for one and writes nothing.
+                ProgramRunner.Post(edit, Sub() edit.Button2.PerformClick())
+                Assert.Equal("VeltaRix: Please select a backup job", app.Answer(DialogResult.OK))
+                Assert.False(Directory.Exists(backups))
+                ProgramRunner.Run(edit, Sub() edit.Close())
+
+                Dim form As NewSchedule = OpenNewSchedule(app)
+                ProgramRunner.Post(form, Sub() form.Button2.PerformClick())
+                Login(app, "backupuser")
+                Assert.True(ProgramRunner.Eventually(main, Function() form.IsDisposed))
+                Assert.Equal({Path.Combine(Source, "Documents"), Path.Combine(Source, "Photos")}, IndexFolders(Job))
+            End Using
+        Finally
+            If Directory.Exists(backups) Then Directory.Delete(backups, True)
+            Directory.Move(backups & ".aside", backups)
         End Try
     End Sub
 
@@ -224,6 +288,24 @@ Public Class ScheduleTests
             Dim task As String() = File.ReadAllLines(TaskFile(Job))
             Assert.Contains("Trigger=Weekly at 18:05 on Friday every 1 week(s)", task)
             Assert.DoesNotContain(task, Function(line) line.StartsWith("Trigger=Daily"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditingAMonthlyJobInAMonthFirstCultureKeepsItsDay()
+        File.WriteAllText(IndexFile(Job), "<?xml version=""1.0"" encoding=""utf-8""?><Index><Schedule frequency=""monthly"" day=""17"" time=""9:30 AM"" firstrun=""True"" lastruntime=""Never"" />" &
+                          "<Folders><Folder path=""" & Path.Combine(Source, "Documents") & """ /></Folders></Index>")
+        Using app As New ProgramRunner()
+            Dim main As Main = app.MainWindow()
+            ProgramRunner.Run(main, Sub() Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US"))
+            Dim form As EditSchedule = OpenEditSchedule(app)
+            Assert.Equal("17 09:30", ProgramRunner.Run(form, Function() form.MonthCalendar1.TodayDate.Day & " " & form.dtpMonthly.Value.ToString("HH:mm")))
+
+            ProgramRunner.Post(form, Sub() form.Button2.PerformClick())
+            Login(app, "backupuser")
+            Assert.True(ProgramRunner.Eventually(main, Function() form.IsDisposed))
+            Assert.StartsWith("monthly 17", IndexSchedule(Job))
+            Assert.Contains("Trigger=Monthly at 09:30 on day(s) 17", File.ReadAllLines(TaskFile(Job)))
         End Using
     End Sub
 
