@@ -400,13 +400,18 @@ Public Class Restore
         RaiseEvent DeActivateControlE()
         RaiseEvent Status("Deletion of files started")
 
-        For Each item As String In files
-            ftp.FtpDelete(item)
-        Next
+        ' The first refused delete stops the rest; the refresh below runs in both cases.
+        Try
+            For Each item As String In files
+                ftp.FtpDelete(item)
+            Next
 
-        ' GetList runs on this same thread, so the refresh starts only after every delete has been
-        ' sent. GetList also re-enables the controls.
-        RaiseEvent Status("Selected files deleted")
+            ' GetList runs on this same thread, so the refresh starts only after every delete has
+            ' been sent. GetList also re-enables the controls.
+            RaiseEvent Status("Selected files deleted")
+        Catch ex As Exception
+            RaiseEvent Status("Error deleting file from server")
+        End Try
 
         ' Refresh the directory
         GetList()
@@ -451,9 +456,9 @@ Public Class Restore
         Try
             ' Initialize a shell folder object to the current selected folder in the file system
             Dim selectedfolder As String = expselecteditem.Path
-            ' Month, day and year are joined without padding. Month 1 day 12 and month 11 day 2 of
-            ' the same year give the same folder name.
-            Dim subfoldername As String = "Restore" & DateTime.Now.Month.ToString & DateTime.Now.Day.ToString & DateTime.Now.Year.ToString
+            ' Month and day have two digits each, so month 1 day 12 and month 11 day 2 of the same
+            ' year give different folder names.
+            Dim subfoldername As String = "Restore" & DateTime.Now.ToString("MMddyyyy")
             'Name of the folder to be used.
 
             If String.Equals("::{00021400-0000-0000-c000-000000000046}", selectedfolder) = True Then
@@ -583,7 +588,7 @@ Public Class Restore
             Try
                 ' Initialize a shell folder object to the current selected folder in the file system
                 Dim selectedfolder As String = ExpTree1.SelectedItem.Path
-                Dim subfoldername As String = "Restore" & DateTime.Now.Month.ToString & DateTime.Now.Day.ToString & DateTime.Now.Year.ToString
+                Dim subfoldername As String = "Restore" & DateTime.Now.ToString("MMddyyyy")
                 If String.Equals("::{00021400-0000-0000-c000-000000000046}", selectedfolder) = True Then
                     'Desktop
                     selectedfolder = My.Computer.FileSystem.SpecialDirectories.Desktop
@@ -608,7 +613,7 @@ Public Class Restore
                 Dim tmp As New Threading.Thread(AddressOf DownloadRecursive)
                 tmp.Start()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "File Download Error")
             End Try
 
         Else
@@ -618,7 +623,12 @@ Public Class Restore
     End Sub
 
     Private Sub DownloadRecursive()
-        DownloadFolder(destination_path, directory_download)
+        ' A listing or transfer error ends the download with a status, as in DeleteDirectory.
+        Try
+            DownloadFolder(destination_path, directory_download)
+        Catch ex As Exception
+            RaiseEvent Status("Error downloading folder from server")
+        End Try
     End Sub
 
     ''' <summary>
@@ -655,15 +665,14 @@ Public Class Restore
                 RaiseEvent [Status]("Synchronizing Local Directory Structure")
                 Dim localdir As String = LocalTarget(TargetPath, item.NameOnly)
                 If localdir Is Nothing Then Continue For
-                ' Recursion happens only when TargetPath\Filename does not exist yet. If that
-                ' local folder already exists, the remote subtree under it is not downloaded.
+                ' The local folder is made when it does not exist yet. An existing one, from an
+                ' earlier download on the same day, is filled again.
                 If Not My.Computer.FileSystem.DirectoryExists(TargetPath & "\" & item.Filename) Then
                     My.Computer.FileSystem.CreateDirectory(localdir)
-                    ' The remote path for recursion comes from the entry's own Path, while the
-                    ' file branch below uses Folderpath.
-                    DownloadFolder(localdir, item.Path & "/" & item.NameOnly)
-
                 End If
+                ' The remote path for recursion comes from the entry's own Path, while the
+                ' file branch below uses Folderpath.
+                DownloadFolder(localdir, item.Path & "/" & item.NameOnly)
 
             Else
                 ' Raise an event to update the status bar
@@ -673,7 +682,7 @@ Public Class Restore
                 'Download Files on Current Directory
                 Dim localfile As String = LocalTarget(TargetPath, item.Filename)
                 If localfile Is Nothing Then Continue For
-                ftp.Download(Folderpath & "/" & item.Filename, localfile, False)
+                ftp.Download(Folderpath & "/" & item.Filename, localfile, True)
                 RaiseEvent [Status]("File Download Successfully")
             End If
 

@@ -5,7 +5,7 @@ Public Class RestoreTests
     Private Shared ReadOnly FtpRoot As String = Environment.GetEnvironmentVariable("VELTARIX_FTP_ROOT")
     Private Shared ReadOnly Password As String = Environment.GetEnvironmentVariable("VELTARIX_FTP_PASSWORD")
     Private ReadOnly local As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "veltarix-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly dated As String = Path.Combine(local, "Restore" & Now.Month & Now.Day & Now.Year)
+    Private ReadOnly dated As String = Path.Combine(local, "Restore" & Now.ToString("MMddyyyy"))
     Private ReadOnly app As ProgramRunner
 
     ' Mono's settings provider reads the entry assembly's config, and xunit's test domain has none, so the
@@ -130,6 +130,24 @@ Public Class RestoreTests
         Threading.Thread.Sleep(500)
         Assert.Equal("content of docs/a.txt", Restored("a.txt"))
         Assert.Equal("content of docs/sub/c.txt", Restored("sub/c.txt"))
+
+        ' Again on the same day: the files and the sub-folder's files are fetched anew.
+        File.WriteAllText(Path.Combine(FtpRoot, "docs/a.txt"), "new a")
+        File.WriteAllText(Path.Combine(FtpRoot, "docs/sub/c.txt"), "new c")
+        ProgramRunner.Run(form, Sub() form.btnDownloadDir.PerformClick())
+        ProgramRunner.Eventually(form, Function() Restored("a.txt") & Restored("sub/c.txt") = "new anew c")
+        Threading.Thread.Sleep(500)
+        Assert.Equal("Directory Downloaded Successfully", ProgramRunner.Run(form, Function() form.ftpstatus.Text))
+        Assert.Equal("new a", Restored("a.txt"))
+        Assert.Equal("new c", Restored("sub/c.txt"))
+
+        ' A folder gone from the server since the listing ends in an error status.
+        Directory.Delete(Path.Combine(FtpRoot, "photos"), True)
+        ProgramRunner.Run(form, Sub()
+                                    form.RemoteDirectories.SelectedNode = Node(form, "photos")
+                                    form.btnDownloadDir.PerformClick()
+                                End Sub)
+        AssertState(form, "Error downloading folder from server, True: docs/ photos/ notes.txt readme.txt")
     End Sub
 
     <Fact>
@@ -144,6 +162,14 @@ Public Class RestoreTests
         AssertState(form, "Remote listing complete, True: docs/ photos/ notes.txt")
         Assert.False(File.Exists(Path.Combine(FtpRoot, "readme.txt")))
         Assert.True(File.Exists(Path.Combine(FtpRoot, "notes.txt")))
+
+        ' A file gone from the server since the listing: the refused delete ends in a new listing.
+        File.Delete(Path.Combine(FtpRoot, "notes.txt"))
+        ProgramRunner.Run(form, Sub()
+                                    form.RemoteFiles.Items(0).Checked = True
+                                    form.btnDelete.PerformClick()
+                                End Sub)
+        AssertState(form, "Remote listing complete, True: docs/ photos/")
     End Sub
 
     <Fact>
