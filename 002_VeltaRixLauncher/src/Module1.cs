@@ -22,6 +22,9 @@ namespace VeltaRixLauncher
 			int intReturnCode;
 			System.Text.StringBuilder objStringBuilder = new System.Text.StringBuilder((int)enumDirectoryPathLength);
 			intReturnCode = GetShortPathName(ref strPath, objStringBuilder, (int)enumDirectoryPathLength);
+			// A failed call (0) leaves the buffer empty; the path is then used as given.
+			if (intReturnCode == 0)
+				return strPath;
 			return objStringBuilder.ToString();
 		}
 
