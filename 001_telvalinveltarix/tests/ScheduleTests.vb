@@ -151,6 +151,8 @@ Public Class ScheduleTests
 
     <Fact>
     Public Sub SubmitChecksNameFoldersAndKeysAndCancelCreatesNothing()
+        ' Where the task of a job named Job & "/Docs" would be saved.
+        Dim slashTasks As String = Path.GetDirectoryName(TaskFile(Job & "/Docs"))
         File.WriteAllText(IndexFile("Taken"), "<Index />")
         Try
             Using app As New ProgramRunner()
@@ -180,7 +182,7 @@ Public Class ScheduleTests
                 ProgramRunner.Post(form, Sub() form.Button2.PerformClick())
                 Login(app, "backupuser")
                 Assert.Contains("Backup Job Not Saved", app.Answer(DialogResult.OK))
-                Assert.False(Directory.Exists(Path.GetDirectoryName(TaskFile(Job & "/Docs"))))
+                Assert.False(Directory.Exists(slashTasks))
                 Assert.False(ProgramRunner.Run(form, Function() form.IsDisposed))
             End Using
 
@@ -194,7 +196,7 @@ Public Class ScheduleTests
             End Using
         Finally
             File.Delete(IndexFile("Taken"))
-            If Directory.Exists(Path.GetDirectoryName(TaskFile(Job & "/Docs"))) Then Directory.Delete(Path.GetDirectoryName(TaskFile(Job & "/Docs")), True)
+            If Directory.Exists(slashTasks) Then Directory.Delete(slashTasks, True)
         End Try
     End Sub
 
