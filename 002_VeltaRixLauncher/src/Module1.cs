@@ -56,12 +56,10 @@ namespace VeltaRixLauncher
 
 		private static string GetBackupFile()
 		{
-			string returnstring = string.Empty;
-			returnstring = My.MyProject.Application.CommandLineArgs[1];
+			string returnstring = My.MyProject.Application.CommandLineArgs[1];
 			if (My.MyProject.Application.CommandLineArgs.Count > 2)
 			{
-				int loopTo = My.MyProject.Application.CommandLineArgs.Count - 1;
-				for (int i = 2; i <= loopTo; i++)
+				for (int i = 2; i < My.MyProject.Application.CommandLineArgs.Count; i++)
 					returnstring += Strings.Space(1) + My.MyProject.Application.CommandLineArgs[i];
 			}
 
@@ -70,13 +68,11 @@ namespace VeltaRixLauncher
 
 		private static string GetBackupFileUpload()
 		{
-			string returnstring = string.Empty;
-			returnstring = My.MyProject.Application.CommandLineArgs[1];
+			string returnstring = My.MyProject.Application.CommandLineArgs[1];
 			if (My.MyProject.Application.CommandLineArgs.Count > 2)
 			{
 				returnstring = "\"" + returnstring;
-				int loopTo = My.MyProject.Application.CommandLineArgs.Count - 1;
-				for (int i = 2; i <= loopTo; i++)
+				for (int i = 2; i < My.MyProject.Application.CommandLineArgs.Count; i++)
 					returnstring += "\\" + Strings.Space(1) + My.MyProject.Application.CommandLineArgs[i];
 				returnstring += "\"";
 			}
@@ -91,9 +87,9 @@ namespace VeltaRixLauncher
 			{
 				foreach (Process theprocess in Process.GetProcesses())
 				{
-					if (Operators.CompareString(theprocess.ProcessName, "rsync.exe", false) == 0)
+					if (theprocess.ProcessName == "rsync.exe")
 						theprocess.Kill();
-					if (Operators.CompareString(theprocess.ProcessName, "ssh.exe", false) == 0)
+					if (theprocess.ProcessName == "ssh.exe")
 						theprocess.Kill();
 				}
 
@@ -135,7 +131,7 @@ namespace VeltaRixLauncher
 			else if (My.MyProject.Computer.FileSystem.FileExists(backupjob + ".required") == true)
 				My.MyProject.Computer.FileSystem.DeleteFile(backupjob + ".required");
 
-			XmlTextWriter thexmlfile = default(XmlTextWriter);
+			XmlTextWriter thexmlfile = null;
 			try
 			{
 				thexmlfile = new XmlTextWriter(startuppath + "\\Backups\\" + backupjob + ".required", System.Text.Encoding.UTF8);
@@ -168,10 +164,8 @@ namespace VeltaRixLauncher
 				thexmlfile.WriteEndElement();
 
 				thexmlfile.WriteStartElement("Folders");
-				foreach (object folder in JobDetail.folders)
+				foreach (string thefolder in JobDetail.folders)
 				{
-					string thefolder = Conversions.ToString(folder);
-
 					thexmlfile.WriteStartElement("Folder");
 					thexmlfile.WriteStartAttribute("path");
 					thexmlfile.WriteString(thefolder);
@@ -205,9 +199,8 @@ namespace VeltaRixLauncher
 				thexmldoc.Load(startuppath + "\\Backups\\" + backupfile + ".required");
 
 				thenodelist = thexmldoc.GetElementsByTagName("Folder");
-				foreach (XmlNode nodeList in thenodelist)
+				foreach (XmlNode thenode in thenodelist)
 				{
-					XmlNode thenode = nodeList;
 					JobDetail.folders.Add(thenode.Attributes["path"].Value);
 				}
 
@@ -252,9 +245,8 @@ namespace VeltaRixLauncher
 
 		private static void SetDirectories()
 		{
-			foreach (object folder in JobDetail.folders)
+			foreach (string thefolder in JobDetail.folders)
 			{
-				string thefolder = Conversions.ToString(folder);
 				if (My.MyProject.Computer.FileSystem.DirectoryExists(thefolder))
 					CommandString += Strings.Space(1) + @"""/cygdrive/" + GetRsyncPath(thefolder) + @"""";
 			}
@@ -268,8 +260,8 @@ namespace VeltaRixLauncher
 
 		private static void ExecuteAsProcess()
 		{
-			StreamReader reader = default(StreamReader);
-			StreamWriter writer = default(StreamWriter);
+			StreamReader reader = null;
+			StreamWriter writer = null;
 			try
 			{
 				var theprocess = new Process();
@@ -296,9 +288,9 @@ namespace VeltaRixLauncher
 					writer.Close();
 				foreach (Process theprocess in Process.GetProcesses())
 				{
-					if (Operators.CompareString(theprocess.ProcessName, "rsync.exe", false) == 0)
+					if (theprocess.ProcessName == "rsync.exe")
 						theprocess.Kill();
-					if (Operators.CompareString(theprocess.ProcessName, "ssh.exe", false) == 0)
+					if (theprocess.ProcessName == "ssh.exe")
 						theprocess.Kill();
 				}
 			}
