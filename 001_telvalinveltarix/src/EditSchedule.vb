@@ -3,7 +3,6 @@ Imports TaskScheduler
 Imports System.IO
 Imports System.Xml
 Imports System.Text
-Imports telvalin.veltarix.EditSchedule
 
 Public Class EditSchedule
     Dim PreviousJobs As New ArrayList
@@ -253,7 +252,7 @@ Public Class EditSchedule
                 Dim timedAction As IExecAction = td.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC)
                 timedAction.Id = "EvdeLio"
                 timedAction.Arguments = JDetail.jobname & Space(1) & Main.UserName
-                timedAction.WorkingDirectory = Application.StartupPath.ToString
+                timedAction.WorkingDirectory = Application.StartupPath
                 timedAction.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
                 Dim fld As ITaskFolder = ts.GetFolder("\")
@@ -263,7 +262,7 @@ Public Class EditSchedule
                     _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
                 ' A manual job is run once immediately after registration.
-                Dim runTimedTask As IRunningTask = regTask.Run(Nothing)
+                regTask.Run(Nothing)
 
             Case "daily"
                 Dim ts As New TaskScheduler.TaskScheduler
@@ -279,7 +278,7 @@ Public Class EditSchedule
                 Dim action As IExecAction = task.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC)
                 action.Id = "EvdeLio"
                 action.Arguments = JDetail.jobname & Space(1) & Main.UserName
-                action.WorkingDirectory = Application.StartupPath.ToString
+                action.WorkingDirectory = Application.StartupPath
                 action.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
                 Dim trigger As IDailyTrigger
@@ -294,8 +293,7 @@ Public Class EditSchedule
                 task.Principal.LogonType = _TASK_LOGON_TYPE.TASK_LOGON_SERVICE_ACCOUNT
 
                 Dim folder As ITaskFolder = ts.GetFolder("\")
-                Dim registeredTask As IRegisteredTask
-                registeredTask = folder.RegisterTaskDefinition( _
+                folder.RegisterTaskDefinition( _
                     "VeltaRix" & JDetail.jobname, task, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _
                     _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
@@ -315,7 +313,7 @@ Public Class EditSchedule
                 Dim action As IExecAction = task.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC)
                 action.Id = "EvdeLio"
                 action.Arguments = JDetail.jobname & Main.UserName
-                action.WorkingDirectory = Application.StartupPath.ToString
+                action.WorkingDirectory = Application.StartupPath
                 action.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
 
@@ -333,8 +331,7 @@ Public Class EditSchedule
 
                 Dim folder As ITaskFolder = ts.GetFolder("\")
 
-                Dim registeredTask As IRegisteredTask
-                registeredTask = folder.RegisterTaskDefinition( _
+                folder.RegisterTaskDefinition( _
                     "VeltaRix" & JDetail.jobname, task, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _
                     _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
@@ -356,7 +353,7 @@ Public Class EditSchedule
                     Dim action As IExecAction = task.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC)
                     action.Id = "Testing Scheduling"
                 action.Arguments = JDetail.jobname & Main.UserName
-                    action.WorkingDirectory = Application.StartupPath.ToString
+                    action.WorkingDirectory = Application.StartupPath
                     action.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
 
@@ -373,8 +370,7 @@ Public Class EditSchedule
 
                     Dim folder As ITaskFolder = ts.GetFolder("\")
 
-                    Dim registeredTask As IRegisteredTask
-                    registeredTask = folder.RegisterTaskDefinition( _
+                    folder.RegisterTaskDefinition( _
                         "VeltaRix" & JDetail.jobname, task, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _
                         _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
         End Select
@@ -386,9 +382,8 @@ Public Class EditSchedule
     Private Sub JobExists2(ByVal name As String)
         name = "VeltaRix" & name
         Dim TaskSchedulerInstance As New Scheduler
-        Dim test As Task
         Try
-            test = TaskSchedulerInstance.Tasks.NewTask(name)
+            TaskSchedulerInstance.Tasks.NewTask(name)
         Catch ex As Exception
             TaskSchedulerInstance.Tasks.Delete(name)
         End Try
@@ -397,8 +392,6 @@ Public Class EditSchedule
         End If
     End Sub
     Private Sub ScheduleJob2()
-
-        Dim temp As String = cbPreviousJobs.SelectedItem & Space(1) & Main.UserName
 
         ' Instanciate the scheduler to use through out this method.
         Dim TaskSchedulerInstance As New Scheduler
@@ -744,9 +737,8 @@ Public Class EditSchedule
         ' Instanciate the scheduler
         Dim TaskSchedulerInstance As New Scheduler
 
-        Dim test As Task
         Try
-            test = TaskSchedulerInstance.Tasks.NewTask(Name)
+            TaskSchedulerInstance.Tasks.NewTask(Name)
             MsgBox("Backup Job Not Found")
         Catch ex As Exception
             TaskSchedulerInstance.Tasks.Delete(Name)

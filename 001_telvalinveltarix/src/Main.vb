@@ -291,7 +291,7 @@ Public Class Main
         ' token with empty user and password runs it only in the logged-on user's session.
         Dim registeredTask As IRegisteredTask = rootFolder.RegisterTaskDefinition("Demo", newTask, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN)
         ' Run starts the task at once, apart from the daily trigger.
-        Dim runTask As IRunningTask = registeredTask.Run(Nothing)
+        registeredTask.Run(Nothing)
 
     End Function
 

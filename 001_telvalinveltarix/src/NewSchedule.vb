@@ -322,16 +322,16 @@ Public Class NewSchedule
                 Dim Action1 As IExecAction = CType(TaskDef1.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC), IExecAction)
                 Action1.Id = "EvdeLio"
                 Action1.Arguments = UName
-                Action1.WorkingDirectory = Application.StartupPath.ToString()
+                Action1.WorkingDirectory = Application.StartupPath
                 Action1.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
                 'Build the root folder.Node, overwriting anything already there 
                 Dim folder As ITaskFolder = TaskSvc.GetFolder("\")
                 ' TASK_CREATE_OR_UPDATE replaces any existing task with the same "VeltaRix"+name.
                 ' The empty user and password go with the interactive-token logon.
-                Dim RegTask As IRegisteredTask = folder.RegisterTaskDefinition("VeltaRix" & (txtJobName.Text.Trim), TaskDef1, CType(TaskScheduler._TASK_CREATION.TASK_CREATE_OR_UPDATE, Integer), "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
+                Dim RegTask As IRegisteredTask = folder.RegisterTaskDefinition("VeltaRix" & (txtJobName.Text.Trim), TaskDef1, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
                 ' In this branch the task is registered and then started straight away.
-                Dim RunningT As IRunningTask = RegTask.Run(Nothing)
+                RegTask.Run(Nothing)
 
             Case "daily"
                 Dim TaskSvc As New TaskScheduler.TaskSchedulerClass
@@ -355,7 +355,7 @@ Public Class NewSchedule
                 Dim Action1 As IExecAction = CType(TaskDef1.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC), IExecAction)
                 Action1.Id = "EvdeLio"
                 Action1.Arguments = UName
-                Action1.WorkingDirectory = Application.StartupPath.ToString()
+                Action1.WorkingDirectory = Application.StartupPath
                 Action1.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
                 'Set the trigger 
@@ -375,7 +375,7 @@ Public Class NewSchedule
 
                 'Build the root folder.Node, overwriting anything already there 
                 Dim folder As ITaskFolder = TaskSvc.GetFolder("\")
-                Dim RegTask As IRegisteredTask = folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, CType(TaskScheduler._TASK_CREATION.TASK_CREATE_OR_UPDATE, Integer), "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
+                folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
             Case "weekly"
                 Dim TaskSvc As New TaskScheduler.TaskSchedulerClass
@@ -399,7 +399,7 @@ Public Class NewSchedule
                 Dim Action1 As IExecAction = CType(TaskDef1.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC), IExecAction)
                 Action1.Id = "Testing Scheduling"
                 Action1.Arguments = UName
-                Action1.WorkingDirectory = Application.StartupPath.ToString()
+                Action1.WorkingDirectory = Application.StartupPath
                 Action1.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
 
@@ -419,7 +419,7 @@ Public Class NewSchedule
 
                 'Build the root folder.Node, overwriting anything already there 
                 Dim folder As ITaskFolder = TaskSvc.GetFolder("\")
-                Dim RegTask As IRegisteredTask = folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, CType(TaskScheduler._TASK_CREATION.TASK_CREATE_OR_UPDATE, Integer), "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
+                folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
 
             Case "monthly"
@@ -444,7 +444,7 @@ Public Class NewSchedule
                 Dim Action1 As IExecAction = CType(TaskDef1.Actions.Create(_TASK_ACTION_TYPE.TASK_ACTION_EXEC), IExecAction)
                 Action1.Id = "Testing Scheduling"
                 Action1.Arguments = UName
-                Action1.WorkingDirectory = Application.StartupPath.ToString()
+                Action1.WorkingDirectory = Application.StartupPath
                 Action1.Path = Application.StartupPath & "\VeltaRixLauncher.exe"
 
 
@@ -464,7 +464,7 @@ Public Class NewSchedule
 
                 'Build the root folder.Node, overwriting anything already there 
                 Dim folder As ITaskFolder = TaskSvc.GetFolder("\")
-                Dim RegTask As IRegisteredTask = folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, CType(TaskScheduler._TASK_CREATION.TASK_CREATE_OR_UPDATE, Integer), "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
+                folder.RegisterTaskDefinition("VeltaRix" & txtJobName.Text.Trim, TaskDef1, _TASK_CREATION.TASK_CREATE_OR_UPDATE, "", "", _TASK_LOGON_TYPE.TASK_LOGON_INTERACTIVE_TOKEN, "")
 
         End Select
     End Sub
@@ -475,7 +475,6 @@ Public Class NewSchedule
     ''' name. Manual jobs just run the launcher.
     ''' </summary>
     Private Sub ScheduleJob2()
-        Dim UName As String = txtJobName.Text.Trim() & Space(1) & Main.UserName
         Dim sc As New TaskScheduler.Scheduler
 
         ' Create a new task

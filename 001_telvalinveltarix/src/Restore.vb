@@ -429,13 +429,8 @@ Public Class Restore
             If files.Count > 0 Then files.Clear()
 
             ' Get the selected files
-            Dim i As Integer = 0
-
             For Each item As ListViewItem In RemoteFiles.CheckedItems
                 files.Add(item.Tag)
-
-                i = i + 1
-
             Next
             ' The local target is captured on the UI thread, because CopyLocal runs on a worker
             ' and reads only this field.
@@ -551,7 +546,6 @@ Public Class Restore
     ''' path, so path is empty when it is removed.
     ''' </summary>
     Private Sub DeleteContent(ByVal path As String, ByVal fdir As FTPfileInfo)
-        Dim Result As Boolean
         Dim relpath As String
 
         For Each item As FTPfileInfo In ftp.ListDirectoryDetail(path)
@@ -567,7 +561,7 @@ Public Class Restore
 
         Next
 
-        Result = ftp.FtpDeleteDirectory(path)
+        ftp.FtpDeleteDirectory(path)
     End Sub
 
     Private Sub FTPDConnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FTPDConnect.Click
