@@ -1,11 +1,9 @@
 using System;
 using System.Diagnostics;
-using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic.CompilerServices;
 using System.IO;
 using System.Runtime.InteropServices;
 using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.Devices;
 using System.Collections;
 using System.Xml;
 using System.Text;
